@@ -1,0 +1,205 @@
+Option Strict On
+Option Explicit on
+
+Partial Public Class Chater
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
+    Public Enum RunType
+        RunAsServer
+        RunAsClient
+    End Enum
+
+    Private mAddress, mPort As String
+    Private mRunAs As RunType
+    Private bConnected As Boolean = False
+    Private connection As System.Net.Sockets.Socket
+    Private sThread, cThread As System.Threading.Thread
+    Private socketStream As System.Net.Sockets.NetworkStream
+    Private writer As System.IO.BinaryWriter
+    Private reader As System.IO.BinaryReader
+    Private message As String
+    Private listener As System.Net.Sockets.TcpListener
+    Private client As System.Net.Sockets.TcpClient
+    Private bServer As Boolean
+
+    Property Address() As String
+        Get
+            Return mAddress
+        End Get
+        Set(ByVal Value As String)
+            mAddress = Value
+        End Set
+    End Property
+
+    Property Port() As String
+        Get
+            Return mPort
+        End Get
+        Set(ByVal Value As String)
+            mPort = Value
+        End Set
+    End Property
+
+    Property RunAs() As RunType
+        Get
+            Return mRunAs
+        End Get
+        Set(ByVal Value As RunType)
+            mRunAs = Value
+        End Set
+    End Property
+
+    ReadOnly Property isConnected() As Boolean
+        Get
+            Return bConnected
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Copies the address and port from the text boxes, then reads the socket on a background
+    ''' thread so the UI stays responsive. A RunAs value other than the two enum members starts
+    ''' nothing.
+    ''' </summary>
+    Public Sub Start()
+        mAddress = txtIPAddress.Text
+        Port = txtPort.Text
+
+        If mRunAs = RunType.RunAsServer Then
+            sThread = New System.Threading.Thread(AddressOf RunServer)
+            sThread.Start()
+        ElseIf mRunAs = RunType.RunAsClient Then
+            sThread = New System.Threading.Thread(AddressOf RunClient)
+            sThread.Start()
+        End If
+    End Sub
+
+    Public Sub Disconnect()
+        ' "TERMINATE" ends the peer's read loop, so it is written before the writer is closed.
+        ' Closing the writer also closes the stream under it.
+        writer.Write("TERMINATE")
+        writer.Close()
+        reader.Close()
+        listener.Stop()
+        If RunAs = RunType.RunAsServer Then
+            connection.Close()
+        End If
+    End Sub
+
+    Public Sub RunServer()
+        Dim displayMessage As String = ""
+        Dim Server As System.Net.IPAddress
+        Try
+            Server = System.Net.IPAddress.Parse(mAddress)
+            ' Port must hold integer text for CInt to convert.
+            listener = New System.Net.Sockets.TcpListener(Server, CInt(Port))
+            listener.Start()
+
+            'For infinit connection
+            While 1 = 1
+                txtDisplay.AppendText("Waiting for Connection" + ControlChars.CrLf)
+
+                ' Blocks until a peer connects. Only one peer is served at a time, and the next
+                ' accept waits until the current conversation ends with "TERMINATE".
+                connection = listener.AcceptSocket()
+                socketStream = New System.Net.Sockets.NetworkStream(connection)
+                bConnected = True
+
+                writer = New System.IO.BinaryWriter(socketStream)
+                reader = New System.IO.BinaryReader(socketStream)
+                txtDisplay.AppendText("Connection received." + ControlChars.CrLf)
+                writer.Write("Connection successful")
+                lblStatus.BackColor = System.Drawing.Color.SeaGreen
+                txtInput.Enabled = True
+
+                ' Each pass appends before it reads, so a line shows on the following pass. The
+                ' first pass shows whatever displayMessage held before.
+                Do
+                    txtDisplay.AppendText(displayMessage + ControlChars.CrLf)
+                    ' ReadString expects the length-prefixed form written by
+                    ' BinaryWriter.Write(String), so the peer must use the same framing. For
+                    ' example, "Hi" arrives as byte 2 followed by its two UTF-8 bytes.
+                    displayMessage = reader.ReadString()
+                Loop Until (displayMessage = "TERMINATE")
+                txtDisplay.AppendText(ControlChars.CrLf + "Connection has been terminated ")
+            End While
+
+        Catch SockError As System.IO.IOException
+            ' An IOException, such as a socket closing during ReadString, leaves the accept loop
+            ' for good.
+            MsgBox("Server application closing")
+        Finally
+            writer.Close()
+            reader.Close()
+            socketStream.Close()
+            listener.Stop()
+            connection.Close()
+        End Try
+    End Sub
+
+    Public Sub RunClient()
+        Try
+
+            ' Assigning Text replaces earlier content rather than appending to it.
+            txtDisplay.Text = "Attempting connection " + ControlChars.CrLf
+            client = New System.Net.Sockets.TcpClient()
+            Try
+                client.Connect(mAddress, CInt(mPort))
+            Catch
+                MsgBox("connection failed")
+            End Try
+
+            socketStream = client.GetStream
+            bConnected = True
+            writer = New System.IO.BinaryWriter(socketStream)
+            reader = New System.IO.BinaryReader(socketStream)
+
+            lblStatus.Text = ""
+            lblStatus.BackColor = System.Drawing.Color.SeaGreen
+            txtInput.Enabled = True
+
+            Do
+                txtDisplay.AppendText(message + ControlChars.CrLf)
+                message = reader.ReadString()
+            Loop Until message = "TERMINATE"
+            txtDisplay.AppendText(ControlChars.CrLf + "The teminated connection")
+
+        Catch SockeError As System.IO.IOException
+            MsgBox("Server application closing")
+        Finally
+            ' Sending "TERMINATE" here lets the peer's loop end as well, whether this loop ended
+            ' normally or by IOException.
+            writer.Write("TERMINATE")
+            writer.Close()
+            reader.Close()
+            socketStream.Close()
+            client.Close()
+        End Try
+    End Sub
+
+    Private Sub txtInput_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtInput.KeyDown
+        Try
+            ' Whitespace-only input sends nothing, but the text is sent untrimmed.
+            If e.KeyCode = Keys.Enter And txtInput.Text.Trim <> "" Then
+                writer.Write(txtInput.Text)
+                txtDisplay.AppendText(txtInput.Text + ControlChars.CrLf)
+                ' The peer treats "TERMINATE" as the end of the conversation, so this side closes
+                ' too.
+                If txtInput.Text = "TERMINATE" Then
+                    Me.Disconnect()
+                End If
+                txtInput.Clear()
+            End If
+        Catch SockeError As System.Net.Sockets.SocketException
+            txtDisplay.AppendText(ControlChars.CrLf + "Error writing object")
+            txtInput.Focus()
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,77 @@
+Imports System.Threading
+Imports System.Net.Sockets
+
+Namespace Messenger
+Public Class Server
+    Inherits Messenger
+    Private sThread As Thread
+    Private listener As TcpListener
+
+    Private bServer As Boolean
+
+
+    ''' <summary>
+    ''' Overwrites any Address and Port set earlier with these fixed values.
+    ''' </summary>
+    Public Sub Start()
+        mAddress = "192.168.1.2"
+        Port = "12345"
+        sThread = New System.Threading.Thread(AddressOf RunServer)
+        sThread.Start()
+    End Sub
+
+    Public Overrides Sub Disconnect()
+        ' Checking Connected first means Disconnect can be called again after the socket has
+        ' already closed.
+        If Not connection Is Nothing Then
+            If connection.Connected Then
+                connection.Close()
+            End If
+        End If
+        If Not listener Is Nothing Then
+            listener.Stop()
+        End If
+    End Sub
+
+    Public Sub RunServer()
+        Dim message As String = ""
+        Dim Server As System.Net.IPAddress
+        Try
+            Server = System.Net.IPAddress.Parse(mAddress)
+            listener = New System.Net.Sockets.TcpListener(Server, CInt(Port))
+            listener.Start()
+
+            'For infinit connection
+            While 1 = 1
+                GotMessage("Waitting for request......")
+
+                ' Blocks until a peer connects. Peers are served one at a time.
+                connection = listener.AcceptSocket()
+                socketStream = New System.Net.Sockets.NetworkStream(connection)
+                bConnected = True
+                GotMessage("Received a request and make a connection")
+                writer = New System.IO.BinaryWriter(socketStream)
+                reader = New System.IO.BinaryReader(socketStream)
+                Do
+                    GotMessage(message)
+                    message = reader.ReadString()
+                Loop Until ((message = "TERMINATE") Or (message = "RESPONSE"))
+                If message = "TERMINATE" Then
+                    GotMessage("Connection has been terminated by remote")
+                ElseIf message = "RESPONSE" Then
+                    GotMessage("Connection terminate succeed!")
+                End If
+                ' Resetting here keeps the next conversation's first GotMessage from repeating the
+                ' ending word.
+                message = ""
+            End While
+
+        Catch SockError As System.IO.IOException
+        Finally
+            ' Stops the listener, so no more peers are accepted after an IOException.
+            Disconnect()
+        End Try
+    End Sub
+
+End Class
+End Namespace

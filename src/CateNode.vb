@@ -145,10 +145,8 @@ Public Class CateNode
         Dim index2 As Integer
         Dim nameComparer As NodeNameComparer
         Dim list2 As New ArrayList
-        Dim iterator As IEnumerator
-        iterator = Nodes.GetEnumerator
-        Do While iterator.MoveNext
-            t3 = CType(iterator.Current, MyNode)
+        Do While Nodes.Count > 0
+            t3 = CType(Nodes(0), MyNode)
             If CType(Nodes(0), MyNode).isCate Then
                 Console.WriteLine(Nodes(0).Text + " is cate ;" + t3.GetType.ToString)
                 list1.Add(Nodes(0))

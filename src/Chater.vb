@@ -81,13 +81,20 @@ Partial Public Class Chater
     End Sub
 
     Public Sub Disconnect()
+        ' Cleared first, so this side's reading thread takes the closing of its stream as the end
+        ' of the conversation.
+        bConnected = False
         ' "TERMINATE" ends the peer's read loop, so it is written before the writer is closed.
         ' Closing the writer also closes the stream under it.
-        writer.Write("TERMINATE")
+        Try
+            writer.Write("TERMINATE")
+        Catch SockeError As System.IO.IOException
+            ' The peer has already closed its end.
+        End Try
         writer.Close()
         reader.Close()
-        listener.Stop()
         If RunAs = RunType.RunAsServer Then
+            listener.Stop()
             connection.Close()
         End If
     End Sub
@@ -128,8 +135,13 @@ Partial Public Class Chater
                     displayMessage = reader.ReadString()
                 Loop Until (displayMessage = "TERMINATE")
                 txtDisplay.AppendText(ControlChars.CrLf + "Connection has been terminated ")
+                ' This side's Disconnect ended it: the server stops.
+                If Not bConnected Then Exit While
             End While
 
+        Catch When Not bConnected
+            ' Disconnect closed the stream or the listener under this thread.
+            txtDisplay.AppendText(ControlChars.CrLf + "Connection has been terminated ")
         Catch SockError As System.IO.IOException
             ' An IOException, such as a socket closing during ReadString, leaves the accept loop
             ' for good.
@@ -153,6 +165,7 @@ Partial Public Class Chater
                 client.Connect(mAddress, CInt(mPort))
             Catch
                 MsgBox("connection failed")
+                Exit Sub
             End Try
 
             socketStream = client.GetStream
@@ -170,15 +183,25 @@ Partial Public Class Chater
             Loop Until message = "TERMINATE"
             txtDisplay.AppendText(ControlChars.CrLf + "The teminated connection")
 
+        Catch When Not bConnected
+            ' Disconnect closed the stream under this thread.
+            txtDisplay.AppendText(ControlChars.CrLf + "The teminated connection")
         Catch SockeError As System.IO.IOException
             MsgBox("Server application closing")
         Finally
-            ' Sending "TERMINATE" here lets the peer's loop end as well, whether this loop ended
-            ' normally or by IOException.
-            writer.Write("TERMINATE")
-            writer.Close()
-            reader.Close()
-            socketStream.Close()
+            ' Unless this side's Disconnect already did, sending "TERMINATE" here lets the peer's
+            ' loop end as well, whether this loop ended normally or by IOException. A peer that
+            ' ended the conversation may have closed its end already.
+            If bConnected Then
+                bConnected = False
+                Try
+                    writer.Write("TERMINATE")
+                Catch SockeError As System.IO.IOException
+                End Try
+                writer.Close()
+                reader.Close()
+                socketStream.Close()
+            End If
             client.Close()
         End Try
     End Sub
@@ -187,19 +210,26 @@ Partial Public Class Chater
         Try
             ' Whitespace-only input sends nothing, but the text is sent untrimmed.
             If e.KeyCode = Keys.Enter And txtInput.Text.Trim <> "" Then
-                writer.Write(txtInput.Text)
+                ' Shown first: once Disconnect closes the stream, the reading thread writes to the
+                ' display too.
                 txtDisplay.AppendText(txtInput.Text + ControlChars.CrLf)
-                ' The peer treats "TERMINATE" as the end of the conversation, so this side closes
-                ' too.
+                ' The peer treats "TERMINATE" as the end of the conversation, so Disconnect sends
+                ' it and this side closes too.
                 If txtInput.Text = "TERMINATE" Then
                     Me.Disconnect()
+                Else
+                    writer.Write(txtInput.Text)
                 End If
                 txtInput.Clear()
             End If
-        Catch SockeError As System.Net.Sockets.SocketException
+        Catch SockeError As System.IO.IOException
             txtDisplay.AppendText(ControlChars.CrLf + "Error writing object")
             txtInput.Focus()
         End Try
+    End Sub
+
+    Private Sub btnSend_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSend.Click
+        txtInput_KeyDown(sender, New KeyEventArgs(Keys.Enter))
     End Sub
 
 End Class

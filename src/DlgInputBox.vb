@@ -5,6 +5,7 @@
 Public Class DlgInputBox
     Private oneInputAreaHeight As Integer
     Private IntervalToOKButton As Integer
+    Private txtInputN() As TextBox
 
     Public Class InputResultClass
         Public isOk As Boolean          '----保存用户按下的是 OK 还是 Cancel
@@ -111,7 +112,7 @@ Public Class DlgInputBox
         ' These arrays hold only the rows after the first. With InputAmount 1 the upper bound is
         ' -1, so they are empty and the loop below does not run.
         Dim lblInputN(Me.mInputAmount - 2) As Label
-        Dim txtInputN(Me.mInputAmount - 2) As TextBox
+        ReDim txtInputN(Me.mInputAmount - 2)
 
         '----计算一个输入栏所占的屏幕长度
         Me.oneInputAreaHeight = Me.txtInput1.Height + Me.txtInput1.Top
@@ -129,6 +130,7 @@ Public Class DlgInputBox
             lblInputN(i).Width = Me.lblInput1.Width
             lblInputN(i).Anchor = Me.lblInput1.Anchor
             lblInputN(i).Top = Me.lblInput1.Top + Me.oneInputAreaHeight * (i + 1)
+            If Not Me.mInfoList Is Nothing AndAlso Me.mInfoList.Length > i + 1 Then lblInputN(i).Text = Me.mInfoList(i + 1)
             Me.Controls.Add(lblInputN(i))
 
             txtInputN(i) = New TextBox()
@@ -152,10 +154,15 @@ Public Class DlgInputBox
 #Region "Handles the Click event of the btnOk Control"
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         Dim mInputResult As New InputResultClass
-        Dim mInputList(Me.mInputAmount + 1) As String
+        Dim mInputList(Me.mInputAmount - 1) As String
+        Dim i As Integer
 
         '----赋值
         mInputResult.InputString = Me.txtInput1.Text
+        mInputList(0) = Me.txtInput1.Text
+        For i = 0 To Me.mInputAmount - 2
+            mInputList(i + 1) = txtInputN(i).Text
+        Next i
         mInputResult.InputList = mInputList
         mInputResult.isOk = True
         Me.InputResult = mInputResult

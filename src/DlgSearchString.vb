@@ -42,12 +42,10 @@ Public Class DlgSearchString
             strMatchWord = ToolKits.TextTools.TextFormater.UnRegEx(strMatchWord)
         End If
         If ckbWholeWord.Checked = True Then
-            ' Each side of the word must be a space, newline or tab, so the selection includes
-            ' those characters and a word at the very start or end of the text has no match.
-            strMatchWord = "[ \n\t]" + strMatchWord + "[ \n\t]"
+            ' Each side of the word must be white space or the start or end of the text; the
+            ' selection holds the word alone.
+            strMatchWord = "(?<!\S)" + strMatchWord + "(?!\S)"
         End If
-
-        matchRegEx = New Text.RegularExpressions.Regex(strMatchWord, regexOptions)
 
         ' An empty search box leaves the previous matches and index in place for Next.
         If Not txtMatchWord.Text = "" Then
@@ -56,12 +54,15 @@ Public Class DlgSearchString
                 ' with 3 matches Next shows 1, then 2, then the complete message.
                 curMatchedIndex = 0
                 Try
-                    matchStrings = System.Text.RegularExpressions.Regex.Matches(txtMatchText.Text, strMatchWord, regexOptions)
+                    matchRegEx = New Text.RegularExpressions.Regex(strMatchWord, regexOptions)
+                    matchStrings = matchRegEx.Matches(txtMatchText.Text)
                 Catch
+                    ' A bad pattern leaves no matches, so Next does nothing until a new Search.
+                    matchStrings = Nothing
                     MsgBox(SEARCH_COMPLETE, MsgBoxStyle.OkOnly, SEARCH_DIALOG_TITLE)
                 End Try
 
-                If matchStrings.Count > 0 Then
+                If Not matchStrings Is Nothing AndAlso matchStrings.Count > 0 Then
                     txtMatchText.Select(matchStrings(curMatchedIndex).Index, matchStrings(curMatchedIndex).Length)
                     txtMatchText.ScrollToCaret()
                     txtMatchText.Focus()
@@ -85,6 +86,14 @@ Public Class DlgSearchString
             ' Incremented even past the last match, so each further Next shows the message again
             ' until a new Search.
             curMatchedIndex += 1
+        End If
+    End Sub
+
+    Private Sub DlgSearchString_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Closing in any way only hides the shared form, as the Close button does.
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
         End If
     End Sub
 

@@ -19,11 +19,6 @@ Public Class ExTextBox
 	Public Delegate Sub KeyPressEventHandler(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
 	Public Event KeyPress As KeyPressEventHandler
 
-	Private Const EM_LINEFROMCHAR As Integer = &HC9
-	Private Const EM_LINEINDEX As Integer = &HBB
-	Private Const EM_LINELENGTH As Integer = &HC1
-	Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
-
 	''' <summary>
 	''' Field initialisers run before the constructor body; the value may be Nothing, which Ctrl+F
 	''' checks.
@@ -48,22 +43,14 @@ Public Class ExTextBox
 	Private Const LINE_NUMBER_WIDTH As Integer = 30
 
 	Protected Sub OnCursorPosChanged()
-		Dim startline As Long
-
 		Dim args As CursorPosChangedEventArgs
-		Dim curPos As Long = Me.SelectionStart + 1
+		Dim beforeCaret As String = Me.Text.Substring(0, Me.SelectionStart)
 
-		' EM_LINEFROMCHAR returns the zero-based line holding the character index; +1 makes it
-		' 1-based.
-		Dim Line As Long = SendMessage(Me.Handle.ToInt32, EM_LINEFROMCHAR, Me.SelectionStart, 0) + 1
-		startline = SendMessage(Me.Handle.ToInt32, EM_LINELENGTH, curPos - 1, 0)
-
-
-		' EM_LINEINDEX gives the first character index of that line, so Column is 1-based: in "ab"
-		' CrLf "cd" with the caret after "c", curPos 6 minus line start 4 gives column 2.
-		Dim LineStartIndex As Long = SendMessage(Me.Handle.ToInt32, EM_LINEINDEX, Line - 1, 0)
-
-		Dim Column As Long = curPos - LineStartIndex
+		' The line feeds before the caret give the 1-based row, and the characters after the last
+		' one the 1-based column: in "ab" CrLf "cd" with the caret after "c", "ab" CrLf "c" holds
+		' one line feed, at 3, so row 2 and column 5 - 3 = 2.
+		Dim Line As Long = beforeCaret.Split(ControlChars.Lf).Length
+		Dim Column As Long = beforeCaret.Length - beforeCaret.LastIndexOf(ControlChars.Lf)
 		args = New CursorPosChangedEventArgs(Line, Column)
 		' raise event with arguments
 		RaiseEvent CursorPosChanged(Me, args)
@@ -82,12 +69,12 @@ Public Class ExTextBox
 		End Select
 
 		If e.Control Then
-			Select Case e.KeyValue
+			Select Case e.KeyCode
 				Case System.Windows.Forms.Keys.A ' Select All
 					Me.SelectAll()
 				Case System.Windows.Forms.Keys.F ' Search/Replace
 					If Not dlgSearchString Is Nothing Then
-						dlgSearchString.Show()
+						DlgSearchString.GetInstance(Me).Show()
 					Else
 						MsgBox("Search dialog init failed!")
 					End If

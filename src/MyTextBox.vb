@@ -45,7 +45,6 @@ Public Class MyTextBox
         DrawBorder(g, wholeRect, 2)
         linePen = New Drawing.Pen(Color.Peru)
         g.DrawLine(linePen, New Point(lineArea.Width, lineArea.Top), New Point(lineArea.Width, lineArea.Height))
-        DrawText(g, textArea, "hello")
         DrawLineNum(g, lineArea, Me.textArea.Lines.Length)
 
 
@@ -73,9 +72,8 @@ Public Class MyTextBox
 
     End Sub
     ''' <summary>
-    ''' Draws length + 1 numbers, 0 through length, because the loop bound is inclusive. Row i sits
-    ''' at y = (i + 1) * (Font.Height + Interval). With height 12 and Interval 2, that is 14, 28,
-    ''' 42.
+    ''' Draws length numbers, 1 through length. Row i sits at y = i * (Font.Height + Interval).
+    ''' With height 12 and Interval 2, that is 14, 28, 42.
     ''' </summary>
     Public Sub DrawLineNum(ByVal g As Graphics, ByVal rect As Rectangle, ByVal length As Long)
         Dim numberPen As Pen
@@ -84,7 +82,7 @@ Public Class MyTextBox
         numberPen = New Pen(System.Drawing.Color.Black)
         sum = 0
         sum2 = 1
-        For sum2 = 0 To CInt(length)
+        For sum2 = 1 To CInt(length)
             sum = sum + Me.Font.Height + Interval
             DrawStringLine(g, (sum2).ToString, rect.Left, sum)
         Next

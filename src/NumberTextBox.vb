@@ -13,7 +13,7 @@ Public Class NumberTextBox
 
     End Sub
 
-    Private bShowLineNumber As Boolean
+    Private bShowLineNumber As Boolean = True
     Private lineFrom As Integer
     Private lineTo As Integer
     Public ReadOnly Property TextArea() As ExTextBox
@@ -27,7 +27,8 @@ Public Class NumberTextBox
         End Get
 
         Set(ByVal Value As Boolean)
-            bShowLineNumber = False
+            bShowLineNumber = Value
+            lstbLineNumber.Visible = Value
         End Set
     End Property
 
@@ -61,20 +62,51 @@ Public Class NumberTextBox
 
 
     End Sub
+    ''' <summary>
+    ''' Selects the text from the first character of one numbered line to the end of the other,
+    ''' in either order. A number of 0 (no line under the mouse) selects nothing.
+    ''' </summary>
     Private Function SelectLine(ByVal lineNumberFrom As Integer, ByVal lineNumberTo As Integer)
-
+        Dim text As String = textBox.Text
+        Dim selStart As Integer = 0
+        Dim selEnd As Integer
+        Dim i As Integer
+        If lineNumberFrom < 1 Or lineNumberTo < 1 Then
+            Return False
+        End If
+        For i = 2 To Math.Min(lineNumberFrom, lineNumberTo)
+            selStart = text.IndexOf(ControlChars.Lf, selStart) + 1
+        Next
+        selEnd = selStart
+        For i = Math.Min(lineNumberFrom, lineNumberTo) To Math.Max(lineNumberFrom, lineNumberTo)
+            selEnd = text.IndexOf(ControlChars.Lf, selEnd) + 1
+            If selEnd = 0 Then
+                selEnd = text.Length + 1
+                Exit For
+            End If
+        Next
+        ' selEnd is past the line feed; the line ends before it and before a carriage return.
+        selEnd -= 1
+        If selEnd > selStart AndAlso text(selEnd - 1) = ControlChars.Cr Then
+            selEnd -= 1
+        End If
+        textBox.Select(selStart, selEnd - selStart)
+        Return True
     End Function
     Private Sub lstbLineNumber_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstbLineNumber.MouseDown
-        ' SelectedIndex is zero-based, so +1 gives a line number. With no selection, -1 gives 0.
-        lineFrom = lstbLineNumber.SelectedIndex + 1
+        ' The index under the mouse is zero-based, so +1 gives a line number. Below the last, -1 gives 0.
+        lineFrom = lstbLineNumber.IndexFromPoint(e.Location) + 1
     End Sub
 
     Private Sub lstbLineNumber_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstbLineNumber.MouseMove
-        SelectLine(lineFrom, lineTo)
-
+        If e.Button = MouseButtons.Left Then
+            lineTo = lstbLineNumber.IndexFromPoint(e.Location) + 1
+            SelectLine(lineFrom, lineTo)
+        End If
     End Sub
 
     Private Sub lstbLineNumber_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstbLineNumber.MouseUp
-        lineTo = lstbLineNumber.SelectedIndex + 1
+        lineTo = lstbLineNumber.IndexFromPoint(e.Location) + 1
+        SelectLine(lineFrom, lineTo)
     End Sub
 End Class

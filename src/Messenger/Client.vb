@@ -11,10 +11,11 @@ Public Class Client
 
 
     ''' <summary>
-    ''' Overwrites any Address and Port set earlier with these fixed values.
+    ''' Overwrites any Address and Port set earlier: the address comes from the host's appSettings
+    ''' key Messenger.Address (192.168.1.2 when absent), the port is always 12345.
     ''' </summary>
     Public Sub Start()
-        mAddress = "192.168.1.2"
+        mAddress = If(System.Configuration.ConfigurationManager.AppSettings("Messenger.Address"), "192.168.1.2")
         Port = "12345"
         cThread = New System.Threading.Thread(AddressOf RunClient)
         cThread.Start()
@@ -34,6 +35,7 @@ Public Class Client
                 mClient.Connect(mAddress, CInt(mPort))
             Catch
                 MsgBox("connection failed")
+                Exit Sub
             End Try
 
             socketStream = mClient.GetStream()

@@ -11,10 +11,11 @@ Public Class Server
 
 
     ''' <summary>
-    ''' Overwrites any Address and Port set earlier with these fixed values.
+    ''' Overwrites any Address and Port set earlier: the address comes from the host's appSettings
+    ''' key Messenger.Address (192.168.1.2 when absent), the port is always 12345.
     ''' </summary>
     Public Sub Start()
-        mAddress = "192.168.1.2"
+        mAddress = If(System.Configuration.ConfigurationManager.AppSettings("Messenger.Address"), "192.168.1.2")
         Port = "12345"
         sThread = New System.Threading.Thread(AddressOf RunServer)
         sThread.Start()
@@ -67,6 +68,10 @@ Public Class Server
             End While
 
         Catch SockError As System.IO.IOException
+        Catch SockError As SocketException
+            ' Disconnect stopped the listener under AcceptSocket.
+        Catch SockError As InvalidOperationException
+            ' Disconnect stopped the listener before AcceptSocket.
         Finally
             ' Stops the listener, so no more peers are accepted after an IOException.
             Disconnect()

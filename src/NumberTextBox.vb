@@ -67,29 +67,15 @@ Public Class NumberTextBox
     ''' in either order. A number of 0 (no line under the mouse) selects nothing.
     ''' </summary>
     Private Function SelectLine(ByVal lineNumberFrom As Integer, ByVal lineNumberTo As Integer)
-        Dim text As String = textBox.Text
-        Dim selStart As Integer = 0
-        Dim selEnd As Integer
-        Dim i As Integer
-        If lineNumberFrom < 1 Or lineNumberTo < 1 Then
+        Dim lines As String() = textBox.Text.Split(ControlChars.Lf)
+        Dim first As Integer = Math.Min(lineNumberFrom, lineNumberTo)
+        Dim last As Integer = Math.Max(lineNumberFrom, lineNumberTo)
+        If first < 1 Then
             Return False
         End If
-        For i = 2 To Math.Min(lineNumberFrom, lineNumberTo)
-            selStart = text.IndexOf(ControlChars.Lf, selStart) + 1
-        Next
-        selEnd = selStart
-        For i = Math.Min(lineNumberFrom, lineNumberTo) To Math.Max(lineNumberFrom, lineNumberTo)
-            selEnd = text.IndexOf(ControlChars.Lf, selEnd) + 1
-            If selEnd = 0 Then
-                selEnd = text.Length + 1
-                Exit For
-            End If
-        Next
-        ' selEnd is past the line feed; the line ends before it and before a carriage return.
-        selEnd -= 1
-        If selEnd > selStart AndAlso text(selEnd - 1) = ControlChars.Cr Then
-            selEnd -= 1
-        End If
+        ' Each line before counts its line feed; the last line ends before its carriage return.
+        Dim selStart As Integer = lines.Take(first - 1).Sum(Function(l) l.Length + 1)
+        Dim selEnd As Integer = lines.Take(last - 1).Sum(Function(l) l.Length + 1) + lines(last - 1).TrimEnd(ControlChars.Cr).Length
         textBox.Select(selStart, selEnd - selStart)
         Return True
     End Function

@@ -94,5 +94,6 @@ Public Class NumberTextBox
     Private Sub lstbLineNumber_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstbLineNumber.MouseUp
         lineTo = lstbLineNumber.IndexFromPoint(e.Location) + 1
         SelectLine(lineFrom, lineTo)
+        textBox.Focus()
     End Sub
 End Class

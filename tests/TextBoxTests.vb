@@ -46,9 +46,13 @@ Public Class TextBoxTests
         Dim list As ListBox = ntb.lstbLineNumber
         Dim two As Rectangle = list.GetItemRectangle(1)
         Dim four As Rectangle = list.GetItemRectangle(3)
+        ' A real press moves the focus to the numbers; raising the event alone does not.
+        Assert.True(list.Focus())
         Fire(list, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, two.X + 2, two.Y + 2, 0))
         Fire(list, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, four.X + 2, four.Y + 2, 0))
         Assert.Equal("l2" + ControlChars.CrLf + "l3" + ControlChars.CrLf + "l4", ntb.TextArea.SelectedText)
+        ' The text area takes the focus, so the selection is seen.
+        Assert.True(ntb.TextArea.Focused)
         ' Upwards to the last line, and below the last number nothing is selected.
         Fire(list, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, four.X + 2, four.Y + 2, 0))
         Fire(list, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, two.X + 2, list.GetItemRectangle(4).Y + 2, 0))

@@ -99,6 +99,13 @@ Partial Public Class Chater
         End If
     End Sub
 
+    ''' <summary>
+    ''' Makes a change to the controls on the thread that created them. The socket threads call it.
+    ''' </summary>
+    Private Sub OnUI(ByVal change As Action)
+        If InvokeRequired Then Invoke(change) Else change()
+    End Sub
+
     Public Sub RunServer()
         Dim displayMessage As String = ""
         Dim Server As System.Net.IPAddress
@@ -110,7 +117,7 @@ Partial Public Class Chater
 
             'For infinit connection
             While 1 = 1
-                txtDisplay.AppendText("Waiting for Connection" + ControlChars.CrLf)
+                OnUI(Sub() txtDisplay.AppendText("Waiting for Connection" + ControlChars.CrLf))
 
                 ' Blocks until a peer connects. Only one peer is served at a time, and the next
                 ' accept waits until the current conversation ends with "TERMINATE".
@@ -120,28 +127,30 @@ Partial Public Class Chater
 
                 writer = New System.IO.BinaryWriter(socketStream)
                 reader = New System.IO.BinaryReader(socketStream)
-                txtDisplay.AppendText("Connection received." + ControlChars.CrLf)
+                OnUI(Sub() txtDisplay.AppendText("Connection received." + ControlChars.CrLf))
                 writer.Write("Connection successful")
-                lblStatus.BackColor = System.Drawing.Color.SeaGreen
-                txtInput.Enabled = True
+                OnUI(Sub()
+                         lblStatus.BackColor = System.Drawing.Color.SeaGreen
+                         txtInput.Enabled = True
+                     End Sub)
 
                 ' Each pass appends before it reads, so a line shows on the following pass. The
                 ' first pass shows whatever displayMessage held before.
                 Do
-                    txtDisplay.AppendText(displayMessage + ControlChars.CrLf)
+                    OnUI(Sub() txtDisplay.AppendText(displayMessage + ControlChars.CrLf))
                     ' ReadString expects the length-prefixed form written by
                     ' BinaryWriter.Write(String), so the peer must use the same framing. For
                     ' example, "Hi" arrives as byte 2 followed by its two UTF-8 bytes.
                     displayMessage = reader.ReadString()
                 Loop Until (displayMessage = "TERMINATE")
-                txtDisplay.AppendText(ControlChars.CrLf + "Connection has been terminated ")
+                OnUI(Sub() txtDisplay.AppendText(ControlChars.CrLf + "Connection has been terminated "))
                 ' This side's Disconnect ended it: the server stops.
                 If Not bConnected Then Exit While
             End While
 
         Catch When Not bConnected
             ' Disconnect closed the stream or the listener under this thread.
-            txtDisplay.AppendText(ControlChars.CrLf + "Connection has been terminated ")
+            OnUI(Sub() txtDisplay.AppendText(ControlChars.CrLf + "Connection has been terminated "))
         Catch SockError As System.IO.IOException
             ' An IOException, such as a socket closing during ReadString, leaves the accept loop
             ' for good.
@@ -159,7 +168,7 @@ Partial Public Class Chater
         Try
 
             ' Assigning Text replaces earlier content rather than appending to it.
-            txtDisplay.Text = "Attempting connection " + ControlChars.CrLf
+            OnUI(Sub() txtDisplay.Text = "Attempting connection " + ControlChars.CrLf)
             client = New System.Net.Sockets.TcpClient()
             Try
                 client.Connect(mAddress, CInt(mPort))
@@ -173,19 +182,21 @@ Partial Public Class Chater
             writer = New System.IO.BinaryWriter(socketStream)
             reader = New System.IO.BinaryReader(socketStream)
 
-            lblStatus.Text = ""
-            lblStatus.BackColor = System.Drawing.Color.SeaGreen
-            txtInput.Enabled = True
+            OnUI(Sub()
+                     lblStatus.Text = ""
+                     lblStatus.BackColor = System.Drawing.Color.SeaGreen
+                     txtInput.Enabled = True
+                 End Sub)
 
             Do
-                txtDisplay.AppendText(message + ControlChars.CrLf)
+                OnUI(Sub() txtDisplay.AppendText(message + ControlChars.CrLf))
                 message = reader.ReadString()
             Loop Until message = "TERMINATE"
-            txtDisplay.AppendText(ControlChars.CrLf + "The teminated connection")
+            OnUI(Sub() txtDisplay.AppendText(ControlChars.CrLf + "The teminated connection"))
 
         Catch When Not bConnected
             ' Disconnect closed the stream under this thread.
-            txtDisplay.AppendText(ControlChars.CrLf + "The teminated connection")
+            OnUI(Sub() txtDisplay.AppendText(ControlChars.CrLf + "The teminated connection"))
         Catch SockeError As System.IO.IOException
             MsgBox("Server application closing")
         Finally

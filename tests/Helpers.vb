@@ -7,17 +7,10 @@ Module Helpers
         target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, {args})
     End Sub
 
-    ''' <summary>
-    ''' A control's thread may be changing a text box while the condition reads it; Mono's text box
-    ''' then throws, and the condition is read again.
-    ''' </summary>
     Public Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
         Dim deadline As Date = Now.AddSeconds(10)
         Do Until Now > deadline
-            Try
-                If condition() Then Return True
-            Catch ex As NullReferenceException
-            End Try
+            If condition() Then Return True
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop

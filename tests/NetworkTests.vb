@@ -104,6 +104,7 @@ Public Class NetworkTests
         Assert.Equal("", chat(0).txtInput.Text)
         Type(chat(0), "TERMINATE")
         Assert.True(WaitFor(Function() chat(1).txtDisplay.Text.Contains("The teminated connection")))
+        Assert.True(WaitFor(Function() chat(0).txtDisplay.Text.Contains("Connection has been terminated")))
         chat(0).FindForm().Close()
     End Sub
 
@@ -117,6 +118,7 @@ Public Class NetworkTests
         Connect(chat(2))
         Type(chat(0), "TERMINATE")
         Assert.True(WaitFor(Function() chat(2).txtDisplay.Text.Contains("The teminated connection")))
+        Assert.True(WaitFor(Function() Occurrences(chat(0), "Connection has been terminated") = 2))
         chat(0).FindForm().Close()
     End Sub
 

@@ -77,6 +77,8 @@ Public Class MyNode
                 ' deepest node found.
                 subNode.TreeView.SelectedNode = subNode
             Next
+            ' Every part found: the path names the last of them. Else the deepest one found is taken.
+            If Not subNode Is Nothing Then parentNode = subNode
 
             If parentNode.isCate Then
                 parentNode.Expand()

@@ -98,7 +98,11 @@ Public Class ColorComboBox
 			nBlue = 255 - curColorToken.Color.B
 
 			Dim textColor As Color = Color.FromArgb(nRed, nGreen, nBlue)
-			e.Graphics.DrawString(curColorToken.Text.ToUpper, Me.Font, New SolidBrush(textColor), (e.Bounds.Width - TEXT_LEN) / 2, e.Bounds.Y)
+			Using textBrush As New SolidBrush(textColor)
+				e.Graphics.DrawString(curColorToken.Text.ToUpper, Me.Font, textBrush, (e.Bounds.Width - TEXT_LEN) / 2, e.Bounds.Y)
+			End Using
+			EraseColorPen.Dispose()
+			ColoredBrush.Dispose()
 		Else
 			' The constructor adds 512 items, so Items(0) exists unless the list was cleared.
 			SelectedItem = Items(0)

@@ -7,6 +7,12 @@ Partial Class ColorSetter
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
+            ' Cleared, so WndProc draws no more while the handle is destroyed.
+            If Not g Is Nothing Then g.Dispose()
+            g = Nothing
+            pen1.Dispose()
+            pen2.Dispose()
+            penColor.Dispose()
         End If
         MyBase.Dispose(disposing)
     End Sub

@@ -59,6 +59,7 @@ Public Class ColorSetter
 
         Set(ByVal Value As Integer)
             mBorderWidth = Value
+            ColorSetter_Resize(Me, EventArgs.Empty)
         End Set
     End Property
     Public Property FullOpen() As Boolean
@@ -81,6 +82,20 @@ Public Class ColorSetter
             ColorDialog.AnyColor = Value
         End Set
     End Property
+    ''' <summary>
+    ''' Lays the rectangles out again for the new size or border width. g is taken again too, as it
+    ''' keeps the bounds the window had when it was made. g is Nothing while the handle is being made
+    ''' and after Dispose.
+    ''' </summary>
+    Private Sub ColorSetter_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+        If g Is Nothing Then Return
+        g.Dispose()
+        g = System.Drawing.Graphics.FromHwnd(Me.Handle)
+        rectFull1 = New Rectangle(0, 0, ClientSize.Width, ClientSize.Height)
+        rectFull2 = New Rectangle(-penWidth, -penWidth, ClientSize.Width, ClientSize.Height)
+        rectColor = New Rectangle(mBorderWidth, mBorderWidth, ClientSize.Width - 2 * (mBorderWidth + penWidth), _
+            ClientSize.Height - 2 * (mBorderWidth + penWidth))
+    End Sub
     Private Sub ColorSetter_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Size = New System.Drawing.Size(64, 24)
 
@@ -94,7 +109,9 @@ Public Class ColorSetter
         If Not g Is Nothing Then
             g.DrawRectangle(pen1, rectFull1)
             g.DrawRectangle(pen2, rectFull2)
-            g.FillRectangle(New SolidBrush(currentColor), rectColor)
+            Using brush As New SolidBrush(currentColor)
+                g.FillRectangle(brush, rectColor)
+            End Using
             g.DrawRectangle(penColor, rectColor)
         End If
 

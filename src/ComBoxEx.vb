@@ -46,8 +46,10 @@ Public Class ExComboBox
 		If e.Index >= 0 Then
 			Dim Token As ExComboBoxItem = Items(e.Index)
 
-			e.Graphics.DrawString(Token.name, Me.Font, _
-			New SolidBrush(e.ForeColor), BORDER_WIDTH, e.Bounds.Y)
+			Using brush As New SolidBrush(e.ForeColor)
+				e.Graphics.DrawString(Token.name, Me.Font, _
+				brush, BORDER_WIDTH, e.Bounds.Y)
+			End Using
 		Else
 			If Items.Count <> 0 Then
 				SelectedItem = Items(0)
@@ -69,7 +71,7 @@ Public Class ExComboBox
 	End Sub
 
 	Public Function GetText() As String
-		If Items.Count > 0 Then
+		If Not SelectedItem Is Nothing Then
 			Return CType(SelectedItem, ExComboBoxItem).name
 		Else
 			Return ""

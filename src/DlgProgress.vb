@@ -89,13 +89,16 @@ Public Class DlgProgress
 
 #Region "进度条重新设置为最小刻度"
     Public Sub Reset()
-        Me.progressBar.Value = 0
+        Me.progressBar.Value = Me.progressBar.Minimum
     End Sub
 #End Region
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaint(e)
         ' The form has no border of its own, so a 2-pixel black frame is drawn instead.
-        ToolKits.DrawTools.DrawBorder(Me.CreateGraphics, Color.Black, 2)
+        Using g As Graphics = Me.CreateGraphics
+            ToolKits.DrawTools.DrawBorder(g, Color.Black, 2)
+        End Using
     End Sub
 
     Private Sub DlgProgress_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -98,7 +98,7 @@ Public Class ExListView
 		' columns its subitems.
 		For Each row As DataRow In Me.mDataSource.Rows
 			ni = ni + 1
-			Dim mainItem As New ListViewItem(CStr(row(startFrom)))
+			Dim mainItem As New ListViewItem(If(row(startFrom) Is System.DBNull.Value, "", CStr(row(startFrom))))
 
 			Dim colstr As String
 			For i = startFrom + 1 To Me.mDataSource.Columns.Count - 1

@@ -91,10 +91,11 @@ Public Class ExTextBox
 		OnCursorPosChanged()
 	End Sub
 
-	Private Sub MyTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub MyTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
 		RaiseEvent KeyPress(sender, e)
 
-		If e.KeyChar = vbCr Then
+		' A multiline box keeps Enter for its new lines.
+		If e.KeyChar = vbCr And Not Multiline Then
 			SendKeys.Send("{Tab}")
 			e.Handled = True
 		End If

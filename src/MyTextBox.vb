@@ -45,6 +45,7 @@ Public Class MyTextBox
         DrawBorder(g, wholeRect, 2)
         linePen = New Drawing.Pen(Color.Peru)
         g.DrawLine(linePen, New Point(lineArea.Width, lineArea.Top), New Point(lineArea.Width, lineArea.Height))
+        linePen.Dispose()
         DrawLineNum(g, lineArea, Me.textArea.Lines.Length)
 
 
@@ -58,6 +59,7 @@ Public Class MyTextBox
         borderPen = New Pen(System.Drawing.Color.Black, borderWidth)
 
         g.DrawRectangle(borderPen, rect)
+        borderPen.Dispose()
     End Sub
     Public Sub DrawText(ByVal g As Graphics, ByVal rect As Rectangle, ByVal text As String)
 
@@ -69,6 +71,7 @@ Public Class MyTextBox
         ' One row, drawn at y = Font.Height + Interval.
         sum = sum + Me.Font.Height + Interval
         DrawStringLine(g, text, rect.Left, sum)
+        textPen.Dispose()
 
     End Sub
     ''' <summary>
@@ -86,10 +89,12 @@ Public Class MyTextBox
             sum = sum + Me.Font.Height + Interval
             DrawStringLine(g, (sum2).ToString, rect.Left, sum)
         Next
+        numberPen.Dispose()
     End Sub
     Private Sub DrawStringLine(ByVal g As Graphics, ByVal str As String, ByVal x As Single, ByVal y As Single)
         Dim sb As SolidBrush
         sb = New SolidBrush(Me.ForeColor)
         g.DrawString(str, Me.Font, sb, x, y)
+        sb.Dispose()
     End Sub
 End Class

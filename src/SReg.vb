@@ -14,14 +14,16 @@ Public Class SReg
     ' KeyPath is like:"Software\\dk","Software\\sd\\ert\\43"
     Public Shared Function OpenSubKey(ByVal keyPath As String) As RegistryKey
         Dim currentKey As RegistryKey = Registry.CurrentUser
+        Dim nextKey As RegistryKey
         Dim i As Integer
         Dim pathRegex As New Regex("[^\\]+")
         Dim matches As MatchCollection = pathRegex.Matches(keyPath)
         For i = 0 To matches.Count - 1
-            ' A missing part gives Nothing, and the next pass calls OpenSubKey on it. Only the
-            ' last part may be absent without an exception.
-            currentKey = currentKey.OpenSubKey(matches(i).Value, False)
-
+            ' A missing part gives Nothing, which is returned. Each key passed through is closed.
+            nextKey = currentKey.OpenSubKey(matches(i).Value, False)
+            If i > 0 Then currentKey.Close()
+            currentKey = nextKey
+            If currentKey Is Nothing Then Exit For
         Next
 
         Return currentKey
@@ -38,10 +40,12 @@ Public Class SReg
         Dim pathRegex As New Regex("[^\\]+")
         Dim matches As MatchCollection = pathRegex.Matches(keyPath)
         For i = 0 To matches.Count - 1
-            currentKey = currentParentKey.OpenSubKey(matches(i).Value, writable)
+            ' A part with more after it is opened writable, so a missing child can be made in it.
+            currentKey = currentParentKey.OpenSubKey(matches(i).Value, writable Or i < matches.Count - 1)
             If currentKey Is Nothing Then
                 currentKey = currentParentKey.CreateSubKey(matches(i).Value)
             End If
+            If i > 0 Then currentParentKey.Close()
             currentParentKey = currentKey
 
 
@@ -74,11 +78,13 @@ Public Class SReg
         ' just opens it. The same path is returned either way.
         For i = 0 To HKEY_Software.SubKeyCount - 1
             If (subKeysName(i) = softwareName) Then
+                HKEY_Software.Close()
                 Return "\software\" + softwareName
             End If
         Next
 
-        HKEY_Software.CreateSubKey(softwareName)
+        HKEY_Software.CreateSubKey(softwareName).Close()
+        HKEY_Software.Close()
         Return "\software\" + softwareName
     End Function
 

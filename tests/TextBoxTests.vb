@@ -15,6 +15,20 @@ Public Class TextBoxTests
     End Sub
 
     <Fact>
+    Public Sub KeyPressIsRaisedAndOnlySingleLineBoxesTakeEnter()
+        For Each multiline As Boolean In {False, True}
+            Dim box As New ExTextBox With {.Multiline = multiline}
+            Dim pressed As Char = Nothing
+            AddHandler box.KeyPress, Sub(sender, e) pressed = e.KeyChar
+            Dim enter As New KeyPressEventArgs(ControlChars.Cr)
+            Fire(box, "OnKeyPress", enter)
+            Assert.Equal(ControlChars.Cr, pressed)
+            ' A multiline box keeps Enter for its new lines.
+            Assert.Equal(Not multiline, enter.Handled)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub CtrlFShowsSearchDialogAimedAtThisBox()
         Dim first As New ExTextBox With {.Text = "one cat"}
         Dim second As New ExTextBox With {.Text = "cat"}

@@ -24,6 +24,7 @@ Public Class TreeNodeTests
         ' A note's path leads to its category, which is selected.
         Assert.Same(work, memo.GetSubNodeViaPath(memo.GetCurTreePath()))
         Assert.Same(work, tree.SelectedNode)
+        Assert.Same(work, root.GetSubNodeViaPath(work.GetCurTreePath()))
     End Sub
 
     <Fact>

@@ -73,9 +73,12 @@ Partial Public Class Chater
 
         If mRunAs = RunType.RunAsServer Then
             sThread = New System.Threading.Thread(AddressOf RunServer)
+            ' A background thread ends with the program, even while it waits for a peer.
+            sThread.IsBackground = True
             sThread.Start()
         ElseIf mRunAs = RunType.RunAsClient Then
             sThread = New System.Threading.Thread(AddressOf RunClient)
+            sThread.IsBackground = True
             sThread.Start()
         End If
     End Sub
@@ -88,8 +91,8 @@ Partial Public Class Chater
         ' Closing the writer also closes the stream under it.
         Try
             writer.Write("TERMINATE")
-        Catch SockeError As System.IO.IOException
-            ' The peer has already closed its end.
+        Catch SockeError As Exception When TypeOf SockeError Is System.IO.IOException OrElse TypeOf SockeError Is ObjectDisposedException
+            ' The peer has already closed its end, or the conversation is over and the socket closed.
         End Try
         writer.Close()
         reader.Close()
@@ -101,8 +104,11 @@ Partial Public Class Chater
 
     ''' <summary>
     ''' Makes a change to the controls on the thread that created them. The socket threads call it.
+    ''' Once the window is closed there is nothing to change: a thread still running then, as the
+    ''' program ends, changes nothing.
     ''' </summary>
     Private Sub OnUI(ByVal change As Action)
+        If IsDisposed Then Return
         If InvokeRequired Then Invoke(change) Else change()
     End Sub
 
@@ -110,10 +116,16 @@ Partial Public Class Chater
         Dim displayMessage As String = ""
         Dim Server As System.Net.IPAddress
         Try
-            Server = System.Net.IPAddress.Parse(mAddress)
-            ' Port must hold integer text for CInt to convert.
-            listener = New System.Net.Sockets.TcpListener(Server, CInt(Port))
-            listener.Start()
+            Try
+                Server = System.Net.IPAddress.Parse(mAddress)
+                ' Port must hold integer text for CInt to convert.
+                listener = New System.Net.Sockets.TcpListener(Server, CInt(Port))
+                listener.Start()
+            Catch
+                ' A bad address or port, or one that this machine cannot listen on.
+                MsgBox("Server failed to start")
+                Exit Sub
+            End Try
 
             'For infinit connection
             While 1 = 1
@@ -146,6 +158,9 @@ Partial Public Class Chater
                 OnUI(Sub() txtDisplay.AppendText(ControlChars.CrLf + "Connection has been terminated "))
                 ' This side's Disconnect ended it: the server stops.
                 If Not bConnected Then Exit While
+                ' The peer ended it: its socket is closed before the next peer is accepted.
+                bConnected = False
+                connection.Close()
             End While
 
         Catch When Not bConnected
@@ -156,11 +171,13 @@ Partial Public Class Chater
             ' for good.
             MsgBox("Server application closing")
         Finally
-            writer.Close()
-            reader.Close()
-            socketStream.Close()
-            listener.Stop()
-            connection.Close()
+            bConnected = False
+            ' Each is Nothing when the listener failed to start or no peer came.
+            If Not writer Is Nothing Then writer.Close()
+            If Not reader Is Nothing Then reader.Close()
+            If Not socketStream Is Nothing Then socketStream.Close()
+            If Not listener Is Nothing Then listener.Stop()
+            If Not connection Is Nothing Then connection.Close()
         End Try
     End Sub
 
@@ -233,7 +250,8 @@ Partial Public Class Chater
                 End If
                 txtInput.Clear()
             End If
-        Catch SockeError As System.IO.IOException
+        Catch SockeError As Exception When TypeOf SockeError Is System.IO.IOException OrElse TypeOf SockeError Is ObjectDisposedException
+            ' The peer has gone, or the conversation is over and its stream closed.
             txtDisplay.AppendText(ControlChars.CrLf + "Error writing object")
             txtInput.Focus()
         End Try

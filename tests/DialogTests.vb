@@ -51,21 +51,12 @@ Public Class DialogTests
     Public Sub BadPatternShowsCompleteMessageAndKeepsSelection()
         Dim box As New TextBox With {.Text = "cat sat"}
         box.Select(4, 3)
-        Dim shown As Boolean = False
+        Dim dlg As DlgSearchString
         ' Closes the message box from inside its own modal loop.
-        Dim closer As New Timer With {.Interval = 200}
-        AddHandler closer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                        If f.Text = DlgSearchString.GetInstance(box).SEARCH_DIALOG_TITLE Then
-                                            shown = True
-                                            f.Close()
-                                        End If
-                                    Next
-                                End Sub
-        closer.Start()
-        Dim dlg As DlgSearchString = Search(box, "c(a", False, False, True)
-        closer.Stop()
-        Assert.True(shown)
+        Using closer As New BoxCloser(DlgSearchString.GetInstance(box).SEARCH_DIALOG_TITLE)
+            dlg = Search(box, "c(a", False, False, True)
+            Assert.Equal(1, closer.Shown)
+        End Using
         Assert.Equal({4, 3}, Selected(box))
         Fire(dlg.btnFindNext, "OnClick", EventArgs.Empty)
         Assert.Equal({4, 3}, Selected(box))

@@ -17,3 +17,27 @@ Module Helpers
         Return False
     End Function
 End Module
+
+''' <summary>
+''' Closes each message box with the given title as it opens, on whatever thread shows it, and
+''' counts them. A box that the library shows without a title has the library's name.
+''' </summary>
+Public Class BoxCloser
+    Implements IDisposable
+    Public Shown As Integer
+    Private ReadOnly timer As New Timer With {.Interval = 100}
+
+    Public Sub New(Optional ByVal title As String = "ControlsLib")
+        AddHandler timer.Tick, Sub()
+                                   For Each box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = title And f.Visible).ToArray()
+                                       Shown += 1
+                                       box.Invoke(Sub() box.Close())
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Dispose()
+    End Sub
+End Class

@@ -58,6 +58,30 @@ Public Class NetworkTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SendingWhenThePeerHasGoneShowsNoConnection()
+        Dim server As New Messenger.Server
+        Dim client As New Messenger.Client
+        Dim serverLines = Listen(server)
+        Using closer As New BoxCloser
+            Try
+                server.Start()
+                Assert.True(WaitFor(Function() Count(serverLines, "Waitting") = 1))
+                client.Start()
+                Assert.True(WaitFor(Function() server.isConnected))
+                client.Disconnect()
+                Assert.False(client.isConnected)
+                client.SendMessage("lost")
+                ' The server's read ends with the client's socket, and the server disconnects.
+                Assert.True(WaitFor(Function() Not server.isConnected))
+                server.SendMessage("lost")
+                Assert.Equal(2, closer.Shown)
+            Finally
+                server.Disconnect()
+            End Try
+        End Using
+    End Sub
+
     ' Chater: two controls on one form, both at 127.0.0.1 and a free port.
     Private Shared Function Chaters(ByVal count As Integer) As Chater()
         Dim form As New Form With {.Width = 900, .Height = 480}
@@ -75,6 +99,9 @@ Public Class NetworkTests
         form.Show()
         result(0).Start()
         Assert.True(WaitFor(Function() result(0).txtDisplay.Text.Contains("Waiting for Connection")))
+        ' The waiting thread does not keep the program running once its window is closed.
+        Dim thread = GetType(Chater).GetField("sThread", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(result(0))
+        Assert.True(CType(thread, Threading.Thread).IsBackground)
         Return result
     End Function
 
@@ -115,6 +142,9 @@ Public Class NetworkTests
         Type(chat(1), "TERMINATE")
         Assert.True(WaitFor(Function() chat(1).txtDisplay.Text.Contains("The teminated connection")))
         Assert.True(WaitFor(Function() chat(0).txtDisplay.Text.Contains("Connection has been terminated") And Occurrences(chat(0), "Waiting for Connection") = 2))
+        ' A line typed after the conversation ended fails to send, and says so.
+        Type(chat(1), "late")
+        Assert.Contains("Error writing object", chat(1).txtDisplay.Text)
         Connect(chat(2))
         Type(chat(0), "TERMINATE")
         Assert.True(WaitFor(Function() chat(2).txtDisplay.Text.Contains("The teminated connection")))
@@ -136,5 +166,16 @@ Public Class NetworkTests
         listener.Start()
         listener.Stop()
         chat(0).FindForm().Close()
+    End Sub
+
+    <Fact>
+    Public Sub ChaterThatCannotListenOrConnectSaysSo()
+        ' Run on this thread, so the message boxes are too.
+        Dim chat As New Chater With {.Address = "127.0.0.1", .Port = "none"}
+        Using closer As New BoxCloser
+            chat.RunServer()
+            chat.RunClient()
+            Assert.Equal(2, closer.Shown)
+        End Using
     End Sub
 End Class

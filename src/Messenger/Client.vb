@@ -22,6 +22,7 @@ Public Class Client
     End Sub
 
     Public Overrides Sub Disconnect()
+        bConnected = False
         If Not mClient Is Nothing Then
             mClient.Close()
         End If
@@ -39,10 +40,11 @@ Public Class Client
             End Try
 
             socketStream = mClient.GetStream()
-            bConnected = True
-            GotMessage("Connection successed!")
+            ' The writer is made first, so a send as soon as isConnected is true has one.
             writer = New System.IO.BinaryWriter(socketStream)
             reader = New System.IO.BinaryReader(socketStream)
+            bConnected = True
+            GotMessage("Connection successed!")
 
             ' The first pass raises GotMessage with an empty string before anything is read.
             Do

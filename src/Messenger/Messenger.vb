@@ -67,6 +67,10 @@ Public MustInherit Class Messenger
             End If
         Catch SockeError As System.Net.Sockets.SocketException
 
+        Catch SockeError As System.IO.IOException
+            ' The peer has closed its end.
+        Catch SockeError As ObjectDisposedException
+            ' Disconnect has closed the stream.
         End Try
     End Sub
 

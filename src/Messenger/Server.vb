@@ -22,12 +22,11 @@ Public Class Server
     End Sub
 
     Public Overrides Sub Disconnect()
-        ' Checking Connected first means Disconnect can be called again after the socket has
-        ' already closed.
+        bConnected = False
+        ' Close releases the socket even after the remote side has dropped it, and may be called
+        ' again on a closed one.
         If Not connection Is Nothing Then
-            If connection.Connected Then
-                connection.Close()
-            End If
+            connection.Close()
         End If
         If Not listener Is Nothing Then
             listener.Stop()
@@ -49,10 +48,11 @@ Public Class Server
                 ' Blocks until a peer connects. Peers are served one at a time.
                 connection = listener.AcceptSocket()
                 socketStream = New System.Net.Sockets.NetworkStream(connection)
-                bConnected = True
-                GotMessage("Received a request and make a connection")
+                ' The writer is made first, so a send as soon as isConnected is true uses this peer's.
                 writer = New System.IO.BinaryWriter(socketStream)
                 reader = New System.IO.BinaryReader(socketStream)
+                bConnected = True
+                GotMessage("Received a request and make a connection")
                 Do
                     GotMessage(message)
                     message = reader.ReadString()
@@ -65,6 +65,9 @@ Public Class Server
                 ' Resetting here keeps the next conversation's first GotMessage from repeating the
                 ' ending word.
                 message = ""
+                ' The conversation is over: its socket is closed before the next peer is accepted.
+                bConnected = False
+                connection.Close()
             End While
 
         Catch SockError As System.IO.IOException

@@ -133,7 +133,7 @@ Public Class CateNode
     ''' Call again after changing nSubCates or nNotes. Text does not follow them by itself.
     ''' </summary>
     Public Sub SetTitle()
-        Text = nName.ToString + "(" + nSubCates.ToString + "," + nNotes.ToString + ")"
+        Text = nName + "(" + nSubCates.ToString + "," + nNotes.ToString + ")"
     End Sub
     ''' <summary>
     ''' Empties Nodes, then re-adds categories before notes, each group ordered by
@@ -141,35 +141,33 @@ Public Class CateNode
     ''' throw.
     ''' </summary>
     Public Sub SortByAlpha()
-        Dim list1 As New ArrayList
-        Dim t3 As MyNode
+        Dim cateNodes As New ArrayList
+        Dim firstNode As MyNode
         Dim index1 As Integer
         Dim index2 As Integer
         Dim nameComparer As NodeNameComparer
-        Dim list2 As New ArrayList
+        Dim noteNodes As New ArrayList
         Do While Nodes.Count > 0
-            t3 = CType(Nodes(0), MyNode)
-            If CType(Nodes(0), MyNode).isCate Then
-                Console.WriteLine(Nodes(0).Text + " is cate ;" + t3.GetType.ToString)
-                list1.Add(Nodes(0))
+            firstNode = CType(Nodes(0), MyNode)
+            If firstNode.isCate Then
+                Console.WriteLine(Nodes(0).Text + " is cate ;" + firstNode.GetType.ToString)
+                cateNodes.Add(Nodes(0))
                 Nodes(0).Remove()
             Else
-                Console.WriteLine(Nodes(0).Text + " is note ;" + t3.GetType.ToString)
-                list2.Add(Nodes(0))
+                Console.WriteLine(Nodes(0).Text + " is note ;" + firstNode.GetType.ToString)
+                noteNodes.Add(Nodes(0))
                 Nodes(0).Remove()
             End If
         Loop
-        index1 = 0
-        index2 = 0
         nameComparer = New NodeNameComparer
-        list1.Sort(nameComparer)
-        list2.Sort(nameComparer)
+        cateNodes.Sort(nameComparer)
+        noteNodes.Sort(nameComparer)
         ' Categories are added first so they always precede notes.
-        For index1 = 0 To list1.Count - 1
-            Nodes.Add(CType(list1(index1), CateNode))
+        For index1 = 0 To cateNodes.Count - 1
+            Nodes.Add(CType(cateNodes(index1), CateNode))
         Next
-        For index2 = 0 To list2.Count - 1
-            Nodes.Add(CType(list2(index2), NoteNode))
+        For index2 = 0 To noteNodes.Count - 1
+            Nodes.Add(CType(noteNodes(index2), NoteNode))
         Next
 
     End Sub

@@ -10,7 +10,6 @@ Public Class NodeNameComparer
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements System.Collections.IComparer.Compare
         Dim nodeX As MyNode
         Dim nodeY As MyNode
-        Dim returnVal As Integer
         nodeX = CType(x, MyNode)
         nodeY = CType(y, MyNode)
         ' the "x" and "y" objects are the nodes you will use for the comparison
@@ -19,7 +18,6 @@ Public Class NodeNameComparer
         Dim culture As New CultureInfo("zh-CN")
         Dim compInfo As CompareInfo = culture.CompareInfo
 
-        returnVal = compInfo.Compare(name1, name2)
-        Return returnVal
+        Return compInfo.Compare(name1, name2)
     End Function
 End Class

@@ -55,11 +55,11 @@ Public Class ColorComboBox
 		Dim iBlue As Integer
 
 		' Step 32 gives 0 to 224 per channel, never 255: 8 x 8 x 8 = 512 items.
-		For iGreen = 0 To 255 Step 32
-			For iRed = 0 To 255 Step 32
+		For iRed = 0 To 255 Step 32
+			For iGreen = 0 To 255 Step 32
 				For iBlue = 0 To 255 Step 32
-					Dim curMidColorItem As New ColorComboItem(Color.FromArgb(iGreen, iRed, iBlue))
-					Me.Items.Add(curMidColorItem)
+					Dim colorItem As New ColorComboItem(Color.FromArgb(iRed, iGreen, iBlue))
+					Me.Items.Add(colorItem)
 				Next
 			Next
 		Next
@@ -80,15 +80,15 @@ Public Class ColorComboBox
 			' Double offsets are rounded to integers: X - 0.4 gives X, Height - 0.8 gives Height -
 			' 1.
 			NewColorBoundToDraw = New Rectangle(e.Bounds.X - BORDER_WIDTH, e.Bounds.Y - BORDER_WIDTH, e.Bounds.Width - BORDER_WIDTH - DISTANCE_TOTEXT, e.Bounds.Height - BORDER_WIDTH - BORDER_WIDTH)
-			Dim EraseColorPen As System.Drawing.Pen
+			Dim FramePen As System.Drawing.Pen
 			Dim ColoredBrush As SolidBrush
 
-			EraseColorPen = New Pen(Drawing.Color.Black)
+			FramePen = New Pen(Drawing.Color.Black)
 			ColoredBrush = New SolidBrush(curColorToken.Color)
 
 
 			e.Graphics.FillRectangle(ColoredBrush, NewColorBoundToDraw)
-			e.Graphics.DrawRectangle(EraseColorPen, NewColorBoundToDraw)
+			e.Graphics.DrawRectangle(FramePen, NewColorBoundToDraw)
 
 			' Inverse channels keep the text readable on the swatch: (32, 64, 96) gives (223, 191,
 			' 159).
@@ -101,7 +101,7 @@ Public Class ColorComboBox
 			Using textBrush As New SolidBrush(textColor)
 				e.Graphics.DrawString(curColorToken.Text.ToUpper, Me.Font, textBrush, (e.Bounds.Width - TEXT_LEN) / 2, e.Bounds.Y)
 			End Using
-			EraseColorPen.Dispose()
+			FramePen.Dispose()
 			ColoredBrush.Dispose()
 		Else
 			' The constructor adds 512 items, so Items(0) exists unless the list was cleared.

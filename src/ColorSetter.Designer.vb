@@ -10,8 +10,8 @@ Partial Class ColorSetter
             ' Cleared, so WndProc draws no more while the handle is destroyed.
             If Not g Is Nothing Then g.Dispose()
             g = Nothing
-            pen1.Dispose()
-            pen2.Dispose()
+            lightPen.Dispose()
+            shadowPen.Dispose()
             penColor.Dispose()
         End If
         MyBase.Dispose(disposing)

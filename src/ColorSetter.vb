@@ -12,9 +12,9 @@ Public Class ColorSetter
 
         ' this statement cannot be changed to any other place, other wise there will be a error 
         ' when you use the control from inside.
-        rectFull1 = New Rectangle(g.VisibleClipBounds.X, g.VisibleClipBounds.Y, g.VisibleClipBounds.Width, _
+        lightFrame = New Rectangle(g.VisibleClipBounds.X, g.VisibleClipBounds.Y, g.VisibleClipBounds.Width, _
             g.VisibleClipBounds.Height)
-        rectFull2 = New Rectangle(g.VisibleClipBounds.X - penWidth, g.VisibleClipBounds.Y - penWidth, g.VisibleClipBounds.Width, _
+        shadowFrame = New Rectangle(g.VisibleClipBounds.X - penWidth, g.VisibleClipBounds.Y - penWidth, g.VisibleClipBounds.Width, _
             g.VisibleClipBounds.Height)
         rectColor = New Rectangle(g.VisibleClipBounds.X + mBorderWidth, g.VisibleClipBounds.Y + mBorderWidth, g.VisibleClipBounds.Width - _
             2 * (mBorderWidth + penWidth), g.VisibleClipBounds.Height - 2 * (mBorderWidth + penWidth))
@@ -32,11 +32,11 @@ Public Class ColorSetter
     ''' </summary>
     Private g As System.Drawing.Graphics = System.Drawing.Graphics.FromHwnd(Me.Handle)
 
-    Private pen1 As New Pen(Color.White, penWidth)
-    Private pen2 As New Pen(Color.Black, penWidth)
+    Private lightPen As New Pen(Color.White, penWidth)
+    Private shadowPen As New Pen(Color.Black, penWidth)
     Private penColor As New Pen(Color.Black, penWidth)
-    Private rectFull1 As Rectangle
-    Private rectFull2 As Rectangle
+    Private lightFrame As Rectangle
+    Private shadowFrame As Rectangle
     Private rectColor As Rectangle
 
     ''' <summary>
@@ -91,8 +91,8 @@ Public Class ColorSetter
         If g Is Nothing Then Return
         g.Dispose()
         g = System.Drawing.Graphics.FromHwnd(Me.Handle)
-        rectFull1 = New Rectangle(0, 0, ClientSize.Width, ClientSize.Height)
-        rectFull2 = New Rectangle(-penWidth, -penWidth, ClientSize.Width, ClientSize.Height)
+        lightFrame = New Rectangle(0, 0, ClientSize.Width, ClientSize.Height)
+        shadowFrame = New Rectangle(-penWidth, -penWidth, ClientSize.Width, ClientSize.Height)
         rectColor = New Rectangle(mBorderWidth, mBorderWidth, ClientSize.Width - 2 * (mBorderWidth + penWidth), _
             ClientSize.Height - 2 * (mBorderWidth + penWidth))
     End Sub
@@ -107,8 +107,8 @@ Public Class ColorSetter
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         MyBase.WndProc(m)
         If Not g Is Nothing Then
-            g.DrawRectangle(pen1, rectFull1)
-            g.DrawRectangle(pen2, rectFull2)
+            g.DrawRectangle(lightPen, lightFrame)
+            g.DrawRectangle(shadowPen, shadowFrame)
             Using brush As New SolidBrush(currentColor)
                 g.FillRectangle(brush, rectColor)
             End Using

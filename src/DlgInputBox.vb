@@ -153,19 +153,19 @@ Public Class DlgInputBox
 
 #Region "Handles the Click event of the btnOk Control"
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
-        Dim mInputResult As New InputResultClass
-        Dim mInputList(Me.mInputAmount - 1) As String
+        Dim result As New InputResultClass
+        Dim inputList(Me.mInputAmount - 1) As String
         Dim i As Integer
 
         '----赋值
-        mInputResult.InputString = Me.txtInput1.Text
-        mInputList(0) = Me.txtInput1.Text
+        result.InputString = Me.txtInput1.Text
+        inputList(0) = Me.txtInput1.Text
         For i = 0 To Me.mInputAmount - 2
-            mInputList(i + 1) = txtInputN(i).Text
+            inputList(i + 1) = txtInputN(i).Text
         Next i
-        mInputResult.InputList = mInputList
-        mInputResult.isOk = True
-        Me.InputResult = mInputResult
+        result.InputList = inputList
+        result.isOk = True
+        Me.InputResult = result
 
         '----隐藏该页面
         Me.Close()
@@ -174,13 +174,13 @@ Public Class DlgInputBox
 
 #Region "Handles the Click event of the btnCancel Control"
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Dim mInputResult As New InputResultClass
+        Dim result As New InputResultClass
 
         '----赋值
-        mInputResult.isOk = False
+        result.isOk = False
 
         '----隐藏该页面
-        Me.InputResult = mInputResult
+        Me.InputResult = result
         Me.Close()
     End Sub
 #End Region

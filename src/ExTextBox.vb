@@ -56,7 +56,7 @@ Public Class ExTextBox
 		RaiseEvent CursorPosChanged(Me, args)
 	End Sub
 
-	Private Sub MyTextBox_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
+	Private Sub ExTextBox_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
 		Select Case e.KeyValue
 			' Only these keys report on key-up; other keys report only through TextChanged when
 			' they edit text.
@@ -83,15 +83,15 @@ Public Class ExTextBox
 
 	End Sub
 
-	Private Sub MyTextBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.TextChanged
+	Private Sub ExTextBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.TextChanged
 		OnCursorPosChanged()
 	End Sub
 
-	Private Sub MyTextBox_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
+	Private Sub ExTextBox_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
 		OnCursorPosChanged()
 	End Sub
 
-	Private Sub MyTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
+	Private Sub ExTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
 		RaiseEvent KeyPress(sender, e)
 
 		' A multiline box keeps Enter for its new lines.

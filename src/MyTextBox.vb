@@ -1,7 +1,7 @@
 Imports System.Drawing
 Imports System.Windows.Forms
 ''' <summary>
-''' Paints a numbered gutter, proportion pixels wide, left of the text area.
+''' Paints a numbered gutter, 30 pixels wide, left of the text area.
 ''' </summary>
 Public Class MyTextBox
 
@@ -26,21 +26,18 @@ Public Class MyTextBox
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
         Dim g As System.Drawing.Graphics
-        Dim proportion As Integer
+        Dim gutterWidth As Integer
 
         Dim linePen As System.Drawing.Pen
         Dim wholeRect As Rectangle
         Dim lineArea As Rectangle
-        Dim textArea As Rectangle
         ' Geometry comes from the clip rectangle, so a partial repaint lays out relative to the
         ' invalidated region only.
         wholeRect = e.ClipRectangle
-        proportion = 30
+        gutterWidth = 30
         g = e.Graphics
 
-        textArea = New Drawing.Rectangle(wholeRect.X + proportion, wholeRect.Y, wholeRect.Width, wholeRect.Height)
-
-        lineArea = New Drawing.Rectangle(wholeRect.X, wholeRect.Y, proportion, wholeRect.Height)
+        lineArea = New Drawing.Rectangle(wholeRect.X, wholeRect.Y, gutterWidth, wholeRect.Height)
 
         DrawBorder(g, wholeRect, 2)
         linePen = New Drawing.Pen(Color.Peru)
@@ -63,15 +60,12 @@ Public Class MyTextBox
     End Sub
     Public Sub DrawText(ByVal g As Graphics, ByVal rect As Rectangle, ByVal text As String)
 
-        Dim textPen As Pen
-        Dim sum As Long
+        Dim y As Long
 
-        textPen = New Pen(System.Drawing.Color.Black)
-        sum = 0
+        y = 0
         ' One row, drawn at y = Font.Height + Interval.
-        sum = sum + Me.Font.Height + Interval
-        DrawStringLine(g, text, rect.Left, sum)
-        textPen.Dispose()
+        y = y + Me.Font.Height + Interval
+        DrawStringLine(g, text, rect.Left, y)
 
     End Sub
     ''' <summary>
@@ -79,17 +73,13 @@ Public Class MyTextBox
     ''' With height 12 and Interval 2, that is 14, 28, 42.
     ''' </summary>
     Public Sub DrawLineNum(ByVal g As Graphics, ByVal rect As Rectangle, ByVal length As Long)
-        Dim numberPen As Pen
-        Dim sum As Long
-        Dim sum2 As Integer
-        numberPen = New Pen(System.Drawing.Color.Black)
-        sum = 0
-        sum2 = 1
-        For sum2 = 1 To CInt(length)
-            sum = sum + Me.Font.Height + Interval
-            DrawStringLine(g, (sum2).ToString, rect.Left, sum)
+        Dim y As Long
+        Dim lineNumber As Integer
+        y = 0
+        For lineNumber = 1 To CInt(length)
+            y = y + Me.Font.Height + Interval
+            DrawStringLine(g, lineNumber.ToString, rect.Left, y)
         Next
-        numberPen.Dispose()
     End Sub
     Private Sub DrawStringLine(ByVal g As Graphics, ByVal str As String, ByVal x As Single, ByVal y As Single)
         Dim sb As SolidBrush

@@ -91,7 +91,7 @@ Partial Public Class Chater
         ' Closing the writer also closes the stream under it.
         Try
             writer.Write("TERMINATE")
-        Catch SockeError As Exception When TypeOf SockeError Is System.IO.IOException OrElse TypeOf SockeError Is ObjectDisposedException
+        Catch SockError As Exception When TypeOf SockError Is System.IO.IOException OrElse TypeOf SockError Is ObjectDisposedException
             ' The peer has already closed its end, or the conversation is over and the socket closed.
         End Try
         writer.Close()
@@ -114,12 +114,12 @@ Partial Public Class Chater
 
     Public Sub RunServer()
         Dim displayMessage As String = ""
-        Dim Server As System.Net.IPAddress
+        Dim serverAddress As System.Net.IPAddress
         Try
             Try
-                Server = System.Net.IPAddress.Parse(mAddress)
+                serverAddress = System.Net.IPAddress.Parse(mAddress)
                 ' Port must hold integer text for CInt to convert.
-                listener = New System.Net.Sockets.TcpListener(Server, CInt(Port))
+                listener = New System.Net.Sockets.TcpListener(serverAddress, CInt(Port))
                 listener.Start()
             Catch
                 ' A bad address or port, or one that this machine cannot listen on.
@@ -214,7 +214,7 @@ Partial Public Class Chater
         Catch When Not bConnected
             ' Disconnect closed the stream under this thread.
             OnUI(Sub() txtDisplay.AppendText(ControlChars.CrLf + "The teminated connection"))
-        Catch SockeError As System.IO.IOException
+        Catch SockError As System.IO.IOException
             MsgBox("Server application closing")
         Finally
             ' Unless this side's Disconnect already did, sending "TERMINATE" here lets the peer's
@@ -224,7 +224,7 @@ Partial Public Class Chater
                 bConnected = False
                 Try
                     writer.Write("TERMINATE")
-                Catch SockeError As System.IO.IOException
+                Catch SockError As System.IO.IOException
                 End Try
                 writer.Close()
                 reader.Close()
@@ -250,7 +250,7 @@ Partial Public Class Chater
                 End If
                 txtInput.Clear()
             End If
-        Catch SockeError As Exception When TypeOf SockeError Is System.IO.IOException OrElse TypeOf SockeError Is ObjectDisposedException
+        Catch SockError As Exception When TypeOf SockError Is System.IO.IOException OrElse TypeOf SockError Is ObjectDisposedException
             ' The peer has gone, or the conversation is over and its stream closed.
             txtDisplay.AppendText(ControlChars.CrLf + "Error writing object")
             txtInput.Focus()

@@ -56,7 +56,7 @@ Public Class Client
             ' conversation on either word.
             writer.Write("RESPONSE")
             GotMessage("connection has been terminated by remote")
-        Catch SockeError As System.IO.IOException
+        Catch SockError As System.IO.IOException
             'Do nothing
         Finally
             ' Runs after a normal end and after an IOException alike, so the client is always

@@ -65,11 +65,11 @@ Public MustInherit Class Messenger
             Else
                 MsgBox("There is no connection to send message")
             End If
-        Catch SockeError As System.Net.Sockets.SocketException
+        Catch SockError As System.Net.Sockets.SocketException
 
-        Catch SockeError As System.IO.IOException
+        Catch SockError As System.IO.IOException
             ' The peer has closed its end.
-        Catch SockeError As ObjectDisposedException
+        Catch SockError As ObjectDisposedException
             ' Disconnect has closed the stream.
         End Try
     End Sub

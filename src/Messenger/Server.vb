@@ -35,10 +35,10 @@ Public Class Server
 
     Public Sub RunServer()
         Dim message As String = ""
-        Dim Server As System.Net.IPAddress
+        Dim serverAddress As System.Net.IPAddress
         Try
-            Server = System.Net.IPAddress.Parse(mAddress)
-            listener = New System.Net.Sockets.TcpListener(Server, CInt(Port))
+            serverAddress = System.Net.IPAddress.Parse(mAddress)
+            listener = New System.Net.Sockets.TcpListener(serverAddress, CInt(Port))
             listener.Start()
 
             'For infinit connection
